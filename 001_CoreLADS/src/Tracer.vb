@@ -29,7 +29,7 @@ Public Class Tracer
     End Sub
     Shared Function GetTraceDir(ByVal v_username) As String
         Dim dirTrace As String = GetConfigurationSetting("LogDir", "C:\")
-        If dirTrace.Substring(dirTrace.Length - 1) <> "\" Then dirTrace = dirTrace & "\"
+        If dirTrace.Substring(dirTrace.Length - 1) <> Path.DirectorySeparatorChar Then dirTrace = dirTrace & Path.DirectorySeparatorChar
 
         dirTrace = Path.Combine(dirTrace, v_username)
         ' The local clock is read on every call, so a run that crosses midnight continues in the
@@ -73,13 +73,13 @@ Public Class Tracer
             ' An empty name gives WW.TRC.txt. ProcessActivity passes "ErrorLog" and so writes
             ' WW.ErrorLog.txt.
             If v_filename = "" Then
-                filename = GetTraceDir(username) & "\" & "WW.TRC.txt"
+                filename = Path.Combine(GetTraceDir(username), "WW.TRC.txt")
             Else
-                filename = GetTraceDir(username) & "\" & "WW." & v_filename & ".txt"
+                filename = Path.Combine(GetTraceDir(username), "WW." & v_filename & ".txt")
             End If
 
             If v_AddToGeneric Then
-                genfile = GetTraceDir(username) & "\Information.txt"
+                genfile = Path.Combine(GetTraceDir(username), "Information.txt")
                 If Not File.Exists(genfile) Then
 
                     Dim writer As StreamWriter = File.CreateText(genfile)

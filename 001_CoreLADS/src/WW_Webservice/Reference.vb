@@ -92,6 +92,41 @@ Namespace WW_Webservice
     '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3074"),  _
      System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.mivovik.com/whirlwind")>  _
+    Public Enum XMLFileType
+        
+        '''<remarks/>
+        StatusUpdate
+        
+        '''<remarks/>
+        PaymentRequest
+        
+        '''<remarks/>
+        NewApplications
+        
+        '''<remarks/>
+        OtherRequests
+    End Enum
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3074"),  _
+     System.SerializableAttribute(),  _
+     System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.mivovik.com/whirlwind")>  _
+    Public Enum Type
+        
+        '''<remarks/>
+        ReceiveXMLFile
+        
+        '''<remarks/>
+        CreateDownloadList
+        
+        '''<remarks/>
+        DownloadFile
+    End Enum
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3074"),  _
+     System.SerializableAttribute(),  _
      System.Diagnostics.DebuggerStepThroughAttribute(),  _
      System.ComponentModel.DesignerCategoryAttribute("code"),  _
      System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.mivovik.com/whirlwind")>  _
@@ -1572,4 +1607,25 @@ Namespace WW_Webservice
             End Get
         End Property
     End Class
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub ProcessRequestCompletedEventHandler(ByVal sender As Object, ByVal e As ProcessRequestCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub LoginCompletedEventHandler(ByVal sender As Object, ByVal e As LoginCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub getAppIDGivenBackOfficeIDCompletedEventHandler(ByVal sender As Object, ByVal e As getAppIDGivenBackOfficeIDCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub getAppTypeGivenBackOfficeIDCompletedEventHandler(ByVal sender As Object, ByVal e As getAppTypeGivenBackOfficeIDCompletedEventArgs)
+    
+    '''<remarks/>
+    <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
+    Public Delegate Sub getAppIDGivenSubmissionIDCompletedEventHandler(ByVal sender As Object, ByVal e As getAppIDGivenSubmissionIDCompletedEventArgs)
+    
 End Namespace

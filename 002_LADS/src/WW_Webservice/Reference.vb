@@ -1509,6 +1509,41 @@ Namespace WW_Webservice
     End Enum
     
     '''<remarks/>
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.mivovik.com/whirlwind"),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3074"),  _
+     System.SerializableAttribute()>  _
+    Public Enum XMLFileType
+        
+        '''<remarks/>
+        StatusUpdate = 0
+        
+        '''<remarks/>
+        PaymentRequest = 1
+        
+        '''<remarks/>
+        NewApplications = 2
+        
+        '''<remarks/>
+        OtherRequests = 3
+    End Enum
+    
+    '''<remarks/>
+    <System.Xml.Serialization.XmlTypeAttribute([Namespace]:="http://www.mivovik.com/whirlwind"),  _
+     System.CodeDom.Compiler.GeneratedCodeAttribute("System.Xml", "2.0.50727.3074"),  _
+     System.SerializableAttribute()>  _
+    Public Enum Type
+        
+        '''<remarks/>
+        ReceiveXMLFile = 0
+        
+        '''<remarks/>
+        CreateDownloadList = 1
+        
+        '''<remarks/>
+        DownloadFile = 2
+    End Enum
+    
+    '''<remarks/>
     <System.CodeDom.Compiler.GeneratedCodeAttribute("System.Web.Services", "2.0.50727.3053")>  _
     Public Delegate Sub GetAuthorityObjectTypeCompletedEventHandler(ByVal sender As Object, ByVal e As GetAuthorityObjectTypeCompletedEventArgs)
     

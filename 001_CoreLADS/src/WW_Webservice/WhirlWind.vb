@@ -58,7 +58,7 @@ Namespace WW_Webservice
             MyBase.New
             ' The address comes from application settings at construction. Assign Url afterwards
             ' to point at another server, and the credential rule in the Url setter then applies.
-            Me.Url = My.MySettings.Default.LADS_WW_Webservice_WhirlWind
+            Me.Url = My.MySettings.Default.CoreLADS_WW_Webservice_WhirlWind
             If (Me.IsLocalFileSystemWebService(Me.Url) = true) Then
                 ' Assigning through the Shadows property sets the explicit flag to True, so the
                 ' next line must follow it to clear the flag again.
