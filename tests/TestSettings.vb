@@ -3,7 +3,7 @@ Imports System.IO
 
 ''' <summary>
 ''' Gives one test its own folder: every setting under data/ in the service's App.config is
-''' pointed below it, the given "Key=Value" pairs are applied, and the file is put back on Dispose.
+''' pointed below it, the given "Key=Value" pairs are applied, the queue is emptied, and the file is put back on Dispose.
 ''' </summary>
 Public Class TestSettings
     Implements IDisposable
@@ -22,7 +22,18 @@ Public Class TestSettings
         Next
         cfg.Save()
         ConfigurationManager.RefreshSection("appSettings")
+        Query("DELETE FROM FileList; DELETE FROM ErrorLog")
     End Sub
+
+    ''' <summary>Runs SQL on the queue's database beside the tests and returns the first table.</summary>
+    Public Shared Function Query(ByVal sql As String) As DataTable
+        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LADS.mdb"))
+            Dim table As New DataTable()
+            connection.Open()
+            Call New Mono.Data.Sqlite.SqliteDataAdapter(sql, connection).Fill(table)
+            Return table
+        End Using
+    End Function
 
     Public Function Folder(ByVal key As String) As String
         Return ConfigurationManager.AppSettings(key)
