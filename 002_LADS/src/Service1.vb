@@ -46,7 +46,7 @@ Public Class Service1
         '
         'tmrStartProcess
         '
-        Me.tmrStartProcess.Enabled = true
+        Me.tmrStartProcess.Enabled = false
         '
         'Service1
         '
@@ -154,8 +154,8 @@ Public Class Service1
 
 
     ''' <summary>
-    ''' This timer is enabled at construction with the default 100 ms interval, so the monitor
-    ''' starts on the second tick, about 200 ms in.
+    ''' OnStart starts the monitor, so this timer is left disabled: started as well, it ran
+    ''' StartMonitor a second time, doubling every watcher and timer handler.
     ''' </summary>
     Private Sub tmrStartProcess_Elapsed(ByVal sender As System.Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrStartProcess.Elapsed
         tmrStartProcess.Stop()
