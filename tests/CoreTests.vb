@@ -21,17 +21,18 @@ Public Class CoreTests
 
     <Fact>
     Public Sub TracerWritesTheDaysFilesUnderLogDirWithOneHeader()
-        Using s As New TestSettings()
-            Tracer.Trace("first entry", False)
-            Tracer.Trace("second entry", False)
-            Tracer.Trace("unpack entry", False, "Unpack")
+        Dim day = Path.Combine(Path.GetFullPath(Configuration.ConfigurationManager.AppSettings("LogDir")), "Unknown", Now.ToString("yyyyMMdd"))
+        File.Delete(Path.Combine(day, "WW.TRC.txt"))
+        Dim mark = Guid.NewGuid().ToString("N")
+        Tracer.Trace("first " & mark, False)
+        Tracer.Trace("second " & mark, False)
+        Tracer.Trace("unpack " & mark, False, "Unpack")
 
-            Dim trc = File.ReadAllText(s.TraceFile("WW.TRC.txt"))
-            Assert.Single(Split(trc, "Trace Log ").Skip(1))
-            Assert.Contains("~ first entry", trc)
-            Assert.Contains("~ second entry", trc)
-            Assert.DoesNotContain("unpack entry", trc)
-            Assert.Contains("~ unpack entry", File.ReadAllText(s.TraceFile("WW.Unpack.txt")))
-        End Using
+        Dim trc = File.ReadAllText(Path.Combine(day, "WW.TRC.txt"))
+        Assert.Single(Split(trc, "Trace Log ").Skip(1))
+        Assert.Contains("~ first " & mark, trc)
+        Assert.Contains("~ second " & mark, trc)
+        Assert.DoesNotContain("unpack " & mark, trc)
+        Assert.Contains("~ unpack " & mark, File.ReadAllText(Path.Combine(day, "WW.Unpack.txt")))
     End Sub
 End Class

@@ -1,33 +1,41 @@
-Imports System.Configuration
 Imports System.IO
+Imports System.Xml
 
 ''' <summary>
-''' Gives one test its own folder: every setting under data/ in the service's App.config is
-''' pointed below it, the given "Key=Value" pairs are applied, the queue is emptied, and the file is put back on Dispose.
+''' Gives one test its own folder and settings: the service's App.config with every folder under
+''' data/ pointed below the test's folder and the given "Key=Value" pairs applied. They are written
+''' as LADS.exe.config in the folder, which mono-service reads there, and as System.Web.dll.config
+''' beside the tests, which a new AppDomain reads once it makes a web-service client (Mono's
+''' System.Web takes over the settings then). The queue beside the tests is emptied.
 ''' </summary>
 Public Class TestSettings
     Implements IDisposable
 
     Public ReadOnly Root As String = Path.Combine(Path.GetTempPath(), "lads-test-" & Guid.NewGuid().ToString("N"))
-    Private ReadOnly configFile As String = AppDomain.CurrentDomain.SetupInformation.ConfigurationFile
-    Private ReadOnly original As String = File.ReadAllText(configFile)
+    Private ReadOnly callerConfig As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "System.Web.dll.config")
+    Private ReadOnly values As New Dictionary(Of String, String)
 
     Public Sub New(ParamArray pairs() As String)
-        Dim cfg = ConfigurationManager.OpenMappedExeConfiguration(New ExeConfigurationFileMap With {.ExeConfigFilename = configFile}, ConfigurationUserLevel.None)
-        For Each setting As KeyValueConfigurationElement In cfg.AppSettings.Settings
-            If setting.Value.StartsWith("data/") Then setting.Value = Path.Combine(Root, setting.Value)
-        Next
+        Dim config As New XmlDocument()
+        config.Load(AppDomain.CurrentDomain.SetupInformation.ConfigurationFile)
         For Each pair In pairs
-            cfg.AppSettings.Settings(pair.Split("="c)(0)).Value = pair.Substring(pair.IndexOf("="c) + 1)
+            values(pair.Split("="c)(0)) = pair.Substring(pair.IndexOf("="c) + 1)
         Next
-        cfg.Save()
-        ConfigurationManager.RefreshSection("appSettings")
+        For Each setting As XmlElement In config.SelectNodes("/configuration/appSettings/add")
+            Dim key = setting.GetAttribute("key")
+            If Not values.ContainsKey(key) Then values(key) = setting.GetAttribute("value")
+            If values(key).StartsWith("data/") Then values(key) = Path.Combine(Root, values(key))
+            setting.SetAttribute("value", values(key))
+        Next
+        Directory.CreateDirectory(Root)
+        config.Save(Path.Combine(Root, "LADS.exe.config"))
+        config.Save(callerConfig)
         Query("DELETE FROM FileList; DELETE FROM ErrorLog")
     End Sub
 
-    ''' <summary>Runs SQL on the queue's database beside the tests and returns the first table.</summary>
-    Public Shared Function Query(ByVal sql As String) As DataTable
-        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LADS.mdb"))
+    ''' <summary>Runs SQL on a queue database, by default the one beside the tests, and returns the first table.</summary>
+    Public Shared Function Query(ByVal sql As String, Optional ByVal database As String = Nothing) As DataTable
+        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & If(database, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LADS.mdb")))
             Dim table As New DataTable()
             connection.Open()
             Call New Mono.Data.Sqlite.SqliteDataAdapter(sql, connection).Fill(table)
@@ -36,15 +44,43 @@ Public Class TestSettings
     End Function
 
     Public Function Folder(ByVal key As String) As String
-        Return ConfigurationManager.AppSettings(key)
+        Return values(key)
     End Function
 
     Public Function TraceFile(ByVal name As String) As String
         Return Path.Combine(Folder("LogDir"), "Unknown", Now.ToString("yyyyMMdd"), name)
     End Function
 
+    Public Function Trace() As String
+        Return If(File.Exists(TraceFile("WW.TRC.txt")), File.ReadAllText(TraceFile("WW.TRC.txt")), "")
+    End Function
+
+    ''' <summary>Runs CoreLADS once by hand, as a caller does, in a new AppDomain with these settings.</summary>
+    Public Sub RunByHand()
+        Dim caller = AppDomain.CreateDomain("caller", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = callerConfig})
+        Try
+            caller.DoCallBack(AddressOf StartByHand)
+        Finally
+            AppDomain.Unload(caller)
+        End Try
+    End Sub
+
+    Private Shared Sub StartByHand()
+        Call New CoreLADS.CoreLADS().StartMonitor(False)
+    End Sub
+
+    ''' <summary>Polls for up to 30 seconds.</summary>
+    Public Shared Function WaitFor(ByVal condition As Func(Of Boolean)) As Boolean
+        Dim deadline = Now.AddSeconds(30)
+        Do Until condition()
+            If Now > deadline Then Return False
+            Threading.Thread.Sleep(200)
+        Loop
+        Return True
+    End Function
+
     Public Sub Dispose() Implements IDisposable.Dispose
-        File.WriteAllText(configFile, original)
-        ConfigurationManager.RefreshSection("appSettings")
+        File.Delete(callerConfig)
+        Directory.Delete(Root, True)
     End Sub
 End Class
