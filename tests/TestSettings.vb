@@ -2,8 +2,8 @@ Imports System.IO
 Imports System.Xml
 
 ''' <summary>
-''' Gives one test its own folder and settings: the service's App.config with every folder under
-''' data/ pointed below the test's folder and the given "Key=Value" pairs applied. They are written
+''' Gives one test its own folder, which the service, the stand-in and a run by hand work in, and
+''' settings: the service's App.config with the given "Key=Value" pairs applied. They are written
 ''' as LADS.exe.config in the folder, which mono-service reads there, and as System.Web.dll.config
 ''' beside the tests, which a new AppDomain reads once it makes a web-service client (Mono's
 ''' System.Web takes over the settings then). The queue beside the tests is emptied.
@@ -24,7 +24,6 @@ Public Class TestSettings
         For Each setting As XmlElement In config.SelectNodes("/configuration/appSettings/add")
             Dim key = setting.GetAttribute("key")
             If Not values.ContainsKey(key) Then values(key) = setting.GetAttribute("value")
-            If values(key).StartsWith("data/") Then values(key) = Path.Combine(Root, values(key))
             setting.SetAttribute("value", values(key))
         Next
         Directory.CreateDirectory(Root)
@@ -43,8 +42,9 @@ Public Class TestSettings
         End Using
     End Function
 
+    ''' <summary>The folder a setting names, below the test's folder.</summary>
     Public Function Folder(ByVal key As String) As String
-        Return values(key)
+        Return Path.Combine(Root, values(key))
     End Function
 
     Public Function TraceFile(ByVal name As String) As String
@@ -58,9 +58,12 @@ Public Class TestSettings
     ''' <summary>Runs CoreLADS once by hand, as a caller does, in a new AppDomain with these settings.</summary>
     Public Sub RunByHand()
         Dim caller = AppDomain.CreateDomain("caller", Nothing, New AppDomainSetup With {.ApplicationBase = AppDomain.CurrentDomain.BaseDirectory, .ConfigurationFile = callerConfig})
+        Dim workingFolder = Environment.CurrentDirectory
+        Environment.CurrentDirectory = Root
         Try
             caller.DoCallBack(AddressOf StartByHand)
         Finally
+            Environment.CurrentDirectory = workingFolder
             AppDomain.Unload(caller)
         End Try
     End Sub

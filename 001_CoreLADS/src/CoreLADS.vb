@@ -769,10 +769,10 @@ Public Class CoreLADS
             For Each node As XmlNode In documents
                 ProcessActivity("deleting file: " & unpackPath & "\" & node("FileName").InnerText.ToString)
                 UnpackProcessActivity("deleting file: " & unpackPath & "\" & node("FileName").InnerText.ToString)
-                IO.File.Delete(unpackPath & "\" & node("FileName").InnerText.ToString)
+                IO.File.Delete(Path.Combine(unpackPath, node("FileName").InnerText.ToString))
             Next
 
-            IO.File.Delete(unpackPath & "\dza.xml")
+            IO.File.Delete(Path.Combine(unpackPath, "dza.xml"))
 
             If removeDZA = True Then
                 Try
