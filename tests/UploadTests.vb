@@ -22,6 +22,8 @@ Public Class UploadTests
             Next
             Assert.Equal("sent before", File.ReadAllText(Path.Combine(s.Folder("StorageFolder.StatusUpdates"), "processed", "a.xml")))
             Assert.Contains("Uploaded Successfully", s.Trace())
+            ' The monitor runs once: a second start would watch every folder twice.
+            Assert.Single(Split(s.Trace(), "In service mode").Skip(1))
         End Using
     End Sub
 
