@@ -8,7 +8,6 @@ Public Class StandIn
     Private ReadOnly server As Process
 
     Public Sub New(ByVal settings As TestSettings)
-        Directory.CreateDirectory(settings.Root)
         Folder = Path.Combine(settings.Root, "data", "WhirlWind")
         server = Process.Start(New ProcessStartInfo("mono", """" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "WhirlWind.exe") & """") With {
             .WorkingDirectory = settings.Root, .UseShellExecute = False, .RedirectStandardOutput = True})
