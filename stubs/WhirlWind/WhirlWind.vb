@@ -119,8 +119,9 @@ Module WhirlWind
                 For Each column In {"filename", "Filesize", "CreatedDate", "Purpose"}
                     table.Columns.Add(column)
                 Next
+                Dim listed = DataPath("listed")
                 For Each waiting In New DirectoryInfo(DataPath("outbox", purpose)).GetFiles()
-                    Dim listedPath = Path.Combine(DataPath("listed"), waiting.Name)
+                    Dim listedPath = Path.Combine(listed, waiting.Name)
                     If Not File.Exists(listedPath) Then
                         table.Rows.Add(waiting.Name, waiting.Length, waiting.LastWriteTime.ToString("s"), purpose)
                         waiting.MoveTo(listedPath)
