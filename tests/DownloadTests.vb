@@ -18,7 +18,7 @@ Public Class DownloadTests
         End Using
     End Sub
 
-    Private Shared Function ListedLogs(ByVal whirlWind As StandIn, ByVal pattern As String) As String()
+    Private Shared Function ReceivedLogs(ByVal whirlWind As StandIn, ByVal pattern As String) As String()
         Dim folder = Path.Combine(whirlWind.Folder, "received", "OtherRequests")
         Return If(Directory.Exists(folder), Directory.GetFiles(folder, pattern), {})
     End Function
@@ -29,7 +29,7 @@ Public Class DownloadTests
             MakePackage(Path.Combine(whirlWind.Folder, "outbox", "Apps", "pkg.dza"), "S1", "plan.pdf", "notes.txt")
             Using service As New LadsService(s)
                 Dim storage = Path.Combine(s.Folder("StorageFolder.RootLocation"), "S1")
-                Assert.True(TestSettings.WaitFor(Function() ListedLogs(whirlWind, "WW.Unpack_*.txt").Length > 0), s.Trace())
+                Assert.True(TestSettings.WaitFor(Function() ReceivedLogs(whirlWind, "WW.Unpack_*.txt").Length > 0), s.Trace())
 
                 Assert.Equal("content of plan.pdf", File.ReadAllText(Path.Combine(storage, "1_2_3_plan.pdf")))
                 Assert.Equal("content of notes.txt", File.ReadAllText(Path.Combine(storage, "2_2_3_notes.txt")))
@@ -76,7 +76,7 @@ Public Class DownloadTests
             MakePackage(Path.Combine(whirlWind.Folder, "outbox", "Apps", "evil.dza"), "S4", "../outside.txt")
             TestSettings.Query("INSERT INTO FileList(FileName, Purpose) VALUES('missing.dza', 'Apps')")
             Using service As New LadsService(s)
-                Assert.True(TestSettings.WaitFor(Function() ListedLogs(whirlWind, "WW.ErrorLog_*.txt").Length > 0 AndAlso
+                Assert.True(TestSettings.WaitFor(Function() ReceivedLogs(whirlWind, "WW.ErrorLog_*.txt").Length > 0 AndAlso
                                                          service.Query("SELECT * FROM FileList WHERE ErrorCount > 0").Rows.Count = 2), s.Trace())
 
                 Assert.False(File.Exists(Path.Combine(s.Folder("StorageFolder.UnpackedTempLocation"), "..", "outside.txt")))
