@@ -6,13 +6,17 @@ Public Class DownloadTests
 
     ''' <summary>Makes a DZA package: dza.xml listing one document per name, and the documents.</summary>
     Private Shared Sub MakePackage(ByVal packagePath As String, ByVal submission As String, ParamArray entries() As String)
-        Directory.CreateDirectory(Path.GetDirectoryName(packagePath))
         Dim documents = String.Concat(entries.Select(Function(name, i) "<PhysicalDocuments><DocNo>" & i + 1 & "</DocNo><SheetNo>2</SheetNo><RevNo>3</RevNo><FileName>" & name & "</FileName></PhysicalDocuments>"))
+        MakeZip(packagePath, "<zip-password>", "<DZA><SUBMISSIONID>" & submission & "</SUBMISSIONID><APPNO>APP-" & submission & "</APPNO>" & documents & "</DZA>", entries)
+    End Sub
+
+    Private Shared Sub MakeZip(ByVal packagePath As String, ByVal password As String, ByVal dzaXml As String, ParamArray entries() As String)
+        Directory.CreateDirectory(Path.GetDirectoryName(packagePath))
         Using zip As New ZipOutputStream(File.Create(packagePath))
-            zip.Password = "<zip-password>"
+            zip.Password = password
             For Each entry In {"dza.xml"}.Concat(entries)
                 zip.PutNextEntry(New ZipEntry(entry))
-                Dim content = Text.Encoding.UTF8.GetBytes(If(entry = "dza.xml", "<DZA><SUBMISSIONID>" & submission & "</SUBMISSIONID><APPNO>APP-" & submission & "</APPNO>" & documents & "</DZA>", "content of " & entry))
+                Dim content = Text.Encoding.UTF8.GetBytes(If(entry = "dza.xml", dzaXml, "content of " & entry))
                 zip.Write(content, 0, content.Length)
             Next
         End Using
@@ -53,6 +57,22 @@ Public Class DownloadTests
             Using service As New LadsService(s)
                 Assert.Equal("content of plan.pdf", File.ReadAllText(Path.Combine(s.Folder("StorageFolder.RootLocation"), "S2", "1_2_3_plan.pdf")))
                 Assert.Equal("True", service.Query("SELECT Unpacked FROM FileList").Rows(0)(0).ToString())
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub APackageThatFailsToUnpackLeavesTheNextOneToUnpack()
+        Using s As New TestSettings(), whirlWind As New StandIn(s)
+            Dim inbound = s.Folder("StorageFolder.DataSpaceInbound")
+            MakeZip(Path.Combine(inbound, "wrongpassword.dza"), "not the password", "<DZA/>", "plan.pdf")
+            MakeZip(Path.Combine(inbound, "nosubmission.dza"), "<zip-password>", "<DZA><APPNO>" & New String("x"c, 1000) & "</APPNO></DZA>")
+            MakePackage(Path.Combine(inbound, "good.dza"), "S5", "plan.pdf")
+            TestSettings.Query("INSERT INTO FileList(FileName, Purpose, Downloaded) VALUES('wrongpassword.dza', 'Apps', 1), ('nosubmission.dza', 'Apps', 1), ('good.dza', 'Apps', 1)")
+            Using service As New LadsService(s)
+                Assert.Equal("content of plan.pdf", File.ReadAllText(Path.Combine(s.Folder("StorageFolder.RootLocation"), "S5", "1_2_3_plan.pdf")))
+                Dim rows = service.Query("SELECT FileName, Unpacked, ErrorCount FROM FileList ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray))
+                Assert.Equal({"wrongpassword.dza False 1", "nosubmission.dza False 1", "good.dza True 0"}, rows)
             End Using
         End Using
     End Sub

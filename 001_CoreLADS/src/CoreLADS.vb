@@ -634,58 +634,61 @@ Public Class CoreLADS
         Dim unpackPath = ConfigurationManager.AppSettings("StorageFolder.UnpackedTempLocation").ToString
         Dim zf As New ZipInputStream(New FileStream(DZAPath, FileMode.Open, FileAccess.Read))
         zf.Password = "<zip-password>"
-        Dim zn As ZipEntry = zf.GetNextEntry()
+        Try
+            Dim zn As ZipEntry = zf.GetNextEntry()
 
 
-        'ensure directory exists
-        Directory.CreateDirectory(unpackPath)
+            'ensure directory exists
+            Directory.CreateDirectory(unpackPath)
 
-        'If the package is unziped then rename the files with the information inside the xml file
-        Do While Not zn Is Nothing
-            ProcessActivity("extracting files to: " & unpackPath & "\" & zn.Name)
+            'If the package is unziped then rename the files with the information inside the xml file
+            Do While Not zn Is Nothing
+                ProcessActivity("extracting files to: " & unpackPath & "\" & zn.Name)
 
 
-            Dim entryPath As String
-            Try
-                entryPath = GetEntryTargetPath(CStr(unpackPath), zn.Name)
-            Catch
-                zf.Close()
-                Throw
-            End Try
+                Dim entryPath As String
+                Try
+                    entryPath = GetEntryTargetPath(CStr(unpackPath), zn.Name)
+                Catch
+                    zf.Close()
+                    Throw
+                End Try
 
-            If zn.IsDirectory Then
-                Directory.CreateDirectory(entryPath)
-            Else
-                If Not Directory.Exists(Path.GetDirectoryName(entryPath)) Then
-                    Directory.CreateDirectory(Path.GetDirectoryName(entryPath))
+                If zn.IsDirectory Then
+                    Directory.CreateDirectory(entryPath)
+                Else
+                    If Not Directory.Exists(Path.GetDirectoryName(entryPath)) Then
+                        Directory.CreateDirectory(Path.GetDirectoryName(entryPath))
+                    End If
+
+                    streamWriter = New FileStream(entryPath, FileMode.Create, FileAccess.Write)
+
+                    Dim Sizebytes As Integer
+                    Dim databuffer(4096) As Byte
+                    Sizebytes = zf.Read(databuffer, 0, 4096)
+                    Do While Sizebytes > 0
+                        streamWriter.Write(databuffer, 0, Sizebytes)
+                        Sizebytes = zf.Read(databuffer, 0, 4096)
+                    Loop
+                    streamWriter.Close()
                 End If
 
-                streamWriter = New FileStream(entryPath, FileMode.OpenOrCreate, FileAccess.Write)
+                Try
+                    zn = zf.GetNextEntry()
+                Catch e As Exception
+                    zn = Nothing
+                End Try
+            Loop
 
-                Dim Sizebytes As Integer
-                Dim databuffer(4096) As Byte
-                Sizebytes = zf.Read(databuffer, 0, 4096)
-                Do While Sizebytes > 0
-                    streamWriter.Write(databuffer, 0, Sizebytes)
-                    Sizebytes = zf.Read(databuffer, 0, 4096)
-                Loop
+        Finally
+            'close the files
+            If Not zf Is Nothing Then
+                zf.Close()
+            End If
+            If Not streamWriter Is Nothing Then
                 streamWriter.Close()
             End If
-
-            Try
-                zn = zf.GetNextEntry()
-            Catch e As Exception
-                zn = Nothing
-            End Try
-        Loop
-
-        'close the files
-        If Not zf Is Nothing Then
-            zf.Close()
-        End If
-        If Not streamWriter Is Nothing Then
-            streamWriter.Close()
-        End If
+        End Try
 
 
         Dim doc As XmlDocument = New XmlDocument
