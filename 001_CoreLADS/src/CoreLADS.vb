@@ -647,12 +647,7 @@ Public Class CoreLADS
 
 
                 Dim entryPath As String
-                Try
-                    entryPath = GetEntryTargetPath(CStr(unpackPath), zn.Name)
-                Catch
-                    zf.Close()
-                    Throw
-                End Try
+                entryPath = GetEntryTargetPath(CStr(unpackPath), zn.Name)
 
                 If zn.IsDirectory Then
                     Directory.CreateDirectory(entryPath)
