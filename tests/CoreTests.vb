@@ -9,7 +9,6 @@ Public Class CoreTests
     <Fact>
     Public Sub UniqueNameAddsTheNextFreeNumberBeforeTheExtension()
         Using s As New TestSettings()
-            Directory.CreateDirectory(s.Root)
             Dim name = Path.Combine(s.Root, "a.zip")
             Assert.Equal(name, New LADS_Fileinfo(name).UniqueName)
             File.WriteAllText(name, "")

@@ -50,19 +50,7 @@ Public Class DownloadTests
     End Sub
 
     <Fact>
-    Public Sub PackagesDownloadedButNotUnpackedAreUnpackedAtStart()
-        Using s As New TestSettings(), whirlWind As New StandIn(s)
-            MakePackage(Path.Combine(s.Folder("StorageFolder.DataSpaceInbound"), "earlier.dza"), "S2", "plan.pdf")
-            TestSettings.Query("INSERT INTO FileList(FileName, Purpose, Downloaded) VALUES('earlier.dza', 'Apps', 1)")
-            Using service As New LadsService(s)
-                Assert.Equal("content of plan.pdf", File.ReadAllText(Path.Combine(s.Folder("StorageFolder.RootLocation"), "S2", "1_2_3_plan.pdf")))
-                Assert.Equal("True", service.Query("SELECT Unpacked FROM FileList").Rows(0)(0).ToString())
-            End Using
-        End Using
-    End Sub
-
-    <Fact>
-    Public Sub APackageThatFailsToUnpackLeavesTheNextOneToUnpack()
+    Public Sub PackagesDownloadedButNotUnpackedAreUnpackedAtStartPastOnesThatFail()
         Using s As New TestSettings(), whirlWind As New StandIn(s)
             Dim inbound = s.Folder("StorageFolder.DataSpaceInbound")
             MakeZip(Path.Combine(inbound, "wrongpassword.dza"), "not the password", "<DZA/>", "plan.pdf")
