@@ -132,8 +132,9 @@ Public Class Service1
                 CoreLADS.Tracer.Trace("Restarting service as system is currently " & Core.CurrentStatus.ToString, True, "", False)
                 ' Start throws if this service is not installed or is already running, and the
                 ' Catch below logs it.
-                Dim service As New System.ServiceProcess.ServiceController("QUARORO-LADS BC Restarter")
-                service.Start()
+                Using service As New System.ServiceProcess.ServiceController("QUARORO-LADS BC Restarter")
+                    service.Start()
+                End Using
             End If
 
 
