@@ -1,3 +1,4 @@
+Imports System.IO
 Imports CoreLADS
 Imports Xunit
 
@@ -14,6 +15,12 @@ Public Class AccessDBTests
         Return CInt(TestSettings.Query("SELECT ID FROM FileList WHERE FileName = '" & fileName & "'").Rows(0)(0))
     End Function
 
+    ''' <summary>How many files this process holds open on the queue beside the tests.</summary>
+    Private Shared Function OpenHandles() As Integer
+        Dim database = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LADS.mdb")
+        Return Directory.GetFiles("/proc/self/fd").Count(Function(fd) Mono.Unix.UnixPath.TryReadLink(fd) = database)
+    End Function
+
     Private Shared Function Listed(ByVal queue As DataSet, ByVal id As Integer) As Boolean
         Return queue.Tables(0).Select("ID = " & id).Length = 1
     End Function
@@ -21,6 +28,7 @@ Public Class AccessDBTests
     <Fact>
     Public Sub AStoredFileIsQueuedUntilDownloadedOrTenErrors()
         Using New TestSettings()
+            Dim heldBefore = OpenHandles()
             Dim downloaded = StoreOne("a.dza")
             Dim failing = StoreOne("b.dza")
             Dim row = AccessDB.ProcessDownloads().Tables(0).Select("ID = " & downloaded)(0)
@@ -35,24 +43,28 @@ Public Class AccessDBTests
             Assert.True(Listed(AccessDB.ProcessDownloads(), failing))
             AccessDB.UpdateErrorCount(failing)
             Assert.False(Listed(AccessDB.ProcessDownloads(), failing))
+            Assert.Equal(heldBefore, OpenHandles())
         End Using
     End Sub
 
     <Fact>
     Public Sub ADownloadedFileWaitsForUnpackingUntilUnpacked()
         Using New TestSettings()
+            Dim heldBefore = OpenHandles()
             Dim id = StoreOne("a.dza")
             Assert.False(Listed(AccessDB.ProcessDownloadedApps(), id))
             AccessDB.UpdateDownload(id)
             Assert.True(Listed(AccessDB.ProcessDownloadedApps(), id))
             AccessDB.UpdateUnpacked(id)
             Assert.False(Listed(AccessDB.ProcessDownloadedApps(), id))
+            Assert.Equal(heldBefore, OpenHandles())
         End Using
     End Sub
 
     <Fact>
     Public Sub StoreErrorDetailsLogsTheCountAsItStandsAndRaisesErrorEvent()
         Using New TestSettings()
+            Dim heldBefore = OpenHandles()
             Dim id = StoreOne("a.dza")
             AccessDB.ErrorEvent = False
             AccessDB.UpdateErrorCount(id)
@@ -63,6 +75,7 @@ Public Class AccessDBTests
             Assert.Single(logged)
             Assert.Equal({id.ToString(), "2", "could not unpack"}, logged(0).ItemArray.Select(Function(v) v.ToString()))
             Assert.True(AccessDB.ErrorEvent)
+            Assert.Equal(heldBefore, OpenHandles())
         End Using
     End Sub
 End Class

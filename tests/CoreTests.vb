@@ -15,6 +15,8 @@ Public Class CoreTests
             Assert.Equal(Path.Combine(s.Root, "a_1.zip"), New LADS_Fileinfo(name).UniqueName)
             File.WriteAllText(Path.Combine(s.Root, "a_1.zip"), "")
             Assert.Equal(Path.Combine(s.Root, "a_2.zip"), New LADS_Fileinfo(name).UniqueName)
+            File.WriteAllText(Path.Combine(s.Root, "b"), "")
+            Assert.Equal(Path.Combine(s.Root, "b_1"), New LADS_Fileinfo(Path.Combine(s.Root, "b")).UniqueName)
         End Using
     End Sub
 

@@ -55,12 +55,18 @@ Public Class DownloadTests
             Dim inbound = s.Folder("StorageFolder.DataSpaceInbound")
             MakeZip(Path.Combine(inbound, "wrongpassword.dza"), "not the password", "<DZA/>", "plan.pdf")
             MakeZip(Path.Combine(inbound, "nosubmission.dza"), "<zip-password>", "<DZA><APPNO>" & New String("x"c, 1000) & "</APPNO></DZA>")
+            MakeZip(Path.Combine(inbound, "nodocno.dza"), "<zip-password>", "<DZA><SUBMISSIONID>S7</SUBMISSIONID><PhysicalDocuments><FileName>plan.pdf</FileName></PhysicalDocuments></DZA>", "plan.pdf")
+            MakePackage(Path.Combine(inbound, "outside.dza"), "../S9", "plan.pdf")
+            MakePackage(Path.Combine(inbound, "stored.dza"), "S6", "plan.pdf")
+            Directory.CreateDirectory(Path.Combine(s.Folder("StorageFolder.RootLocation"), "S6"))
+            File.WriteAllText(Path.Combine(s.Folder("StorageFolder.RootLocation"), "S6", "1_2_3_plan.pdf"), "stored before")
             MakePackage(Path.Combine(inbound, "good.dza"), "S5", "plan.pdf")
-            TestSettings.Query("INSERT INTO FileList(FileName, Purpose, Downloaded) VALUES('wrongpassword.dza', 'Apps', 1), ('nosubmission.dza', 'Apps', 1), ('good.dza', 'Apps', 1)")
+            TestSettings.Query("INSERT INTO FileList(FileName, Purpose, Downloaded) VALUES('wrongpassword.dza', 'Apps', 1), ('nosubmission.dza', 'Apps', 1), ('nodocno.dza', 'Apps', 1), ('outside.dza', 'Apps', 1), ('stored.dza', 'Apps', 1), ('good.dza', 'Apps', 1)")
             Using service As New LadsService(s)
                 Assert.Equal("content of plan.pdf", File.ReadAllText(Path.Combine(s.Folder("StorageFolder.RootLocation"), "S5", "1_2_3_plan.pdf")))
                 Dim rows = service.Query("SELECT FileName, Unpacked, ErrorCount FROM FileList ORDER BY ID").Rows.Cast(Of DataRow).Select(Function(r) String.Join(" ", r.ItemArray))
-                Assert.Equal({"wrongpassword.dza False 1", "nosubmission.dza False 1", "good.dza True 0"}, rows)
+                Assert.Equal({"wrongpassword.dza False 1", "nosubmission.dza False 1", "nodocno.dza False 1", "outside.dza False 1", "stored.dza False 1", "good.dza True 0"}, rows)
+                Assert.False(Directory.Exists(Path.Combine(s.Root, "data", "S9")))
             End Using
         End Using
     End Sub
@@ -70,10 +76,14 @@ Public Class DownloadTests
         Using s As New TestSettings("StorageFolder.RenameFiles=False", "StorageFolder.SubLocation=APPNO", "StorageFolder.RemoveDZA=True"), whirlWind As New StandIn(s)
             Dim package = Path.Combine(s.Folder("StorageFolder.DataSpaceInbound"), "earlier.dza")
             MakePackage(package, "S3", "plan.pdf")
-            TestSettings.Query("INSERT INTO FileList(FileName, Purpose, Downloaded) VALUES('earlier.dza', 'Apps', 1)")
+            MakeZip(Path.Combine(s.Folder("StorageFolder.DataSpaceInbound"), "listsoutside.dza"), "<zip-password>", "<DZA><APPNO>S8</APPNO><PhysicalDocuments><FileName>../kept.txt</FileName></PhysicalDocuments></DZA>")
+            File.WriteAllText(Path.Combine(s.Root, "data", "kept.txt"), "kept")
+            TestSettings.Query("INSERT INTO FileList(FileName, Purpose, Downloaded) VALUES('earlier.dza', 'Apps', 1), ('listsoutside.dza', 'Apps', 1)")
             Using service As New LadsService(s)
                 Assert.Equal("content of plan.pdf", File.ReadAllText(Path.Combine(s.Folder("StorageFolder.RootLocation"), "APP-S3", "plan.pdf")))
                 Assert.False(File.Exists(package))
+                Assert.Equal("kept", File.ReadAllText(Path.Combine(s.Root, "data", "kept.txt")))
+                Assert.Empty(Directory.GetFiles(s.Folder("StorageFolder.RootLocation")))
             End Using
         End Using
     End Sub
@@ -89,10 +99,10 @@ Public Class DownloadTests
 
                 Assert.False(File.Exists(Path.Combine(s.Folder("StorageFolder.UnpackedTempLocation"), "..", "outside.txt")))
                 Dim logged = service.Query("SELECT Message FROM ErrorLog").Rows.Cast(Of DataRow).Select(Function(r) r(0).ToString()).ToList()
-                Assert.Contains(logged, Function(m) m.StartsWith("Zip entry resolves outside the unpack folder"))
+                Assert.Contains(logged, Function(m) m.StartsWith("../outside.txt resolves outside"))
                 Assert.Contains(logged, Function(m) m.StartsWith("No file missing.dza"))
                 Dim errorLog = File.ReadAllText(s.TraceFile("WW.ErrorLog.txt"))
-                Assert.Contains("Zip entry resolves outside the unpack folder: ../outside.txt", errorLog)
+                Assert.Contains("../outside.txt resolves outside data/Unpacked", errorLog)
                 Assert.Contains("No file missing.dza has been listed for download", errorLog)
             End Using
         End Using
@@ -118,6 +128,10 @@ Public Class DownloadTests
                 Assert.True(TestSettings.WaitFor(Function() s.Trace().Contains("Resetting Retry counter")), s.Trace())
                 Dim ticks = Split(s.Trace(), "Timer interval elapsed").Length
                 Assert.True(TestSettings.WaitFor(Function() Split(s.Trace(), "Timer interval elapsed").Length > ticks), s.Trace())
+            End Using
+            ' A restarted WhirlWind knows no earlier token: after the failed cycle, LADS logs in again.
+            Using whirlWind As New StandIn(s)
+                Assert.True(TestSettings.WaitFor(Function() Split(s.Trace(), "Resetting Retry counter").Length > 2), s.Trace())
             End Using
         End Using
     End Sub

@@ -34,10 +34,10 @@ Public Class TestSettings
 
     ''' <summary>Runs SQL on a queue database, by default the one beside the tests, and returns the first table.</summary>
     Public Shared Function Query(ByVal sql As String, Optional ByVal database As String = Nothing) As DataTable
-        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & If(database, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LADS.mdb")))
+        Using connection As New Mono.Data.Sqlite.SqliteConnection("Data Source=" & If(database, Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LADS.mdb"))), command As New Mono.Data.Sqlite.SqliteCommand(sql, connection)
             Dim table As New DataTable()
             connection.Open()
-            Call New Mono.Data.Sqlite.SqliteDataAdapter(sql, connection).Fill(table)
+            Call New Mono.Data.Sqlite.SqliteDataAdapter(command).Fill(table)
             Return table
         End Using
     End Function

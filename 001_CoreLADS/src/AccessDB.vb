@@ -97,6 +97,7 @@ Module AccessDB
         Dim das As New OleDbDataAdapter("select * from FileList where downloaded = 0 and errorcount < 10", connect)
         Dim ds As New DataSet()
         das.Fill(ds)
+        das.SelectCommand.Connection.Close()
 
         Return ds
     End Function
@@ -107,6 +108,7 @@ Module AccessDB
         Dim das As New OleDbDataAdapter("select * from FileList where (unpacked = False and downloaded = True and ErrorCount < 10)", connect)
         Dim ds As New DataSet()
         das.Fill(ds)
+        das.SelectCommand.Connection.Close()
         Return ds
     End Function
 
@@ -118,11 +120,11 @@ Module AccessDB
         cmd.Parameters.AddWithValue("ID", FileID)
         Try
             cmd.ExecuteNonQuery()
-            cmd.Connection.Close()
         Catch ex As Exception
             ProcessActivity(ex.Message)
 
         End Try
+        cmd.Connection.Close()
     End Sub
 
     Public Sub UpdateUnpacked(ByVal FileID As Int32)
@@ -166,6 +168,7 @@ Module AccessDB
         das.SelectCommand.Parameters.AddWithValue("ID", FileID)
         Dim ds As New DataSet()
         das.Fill(ds)
+        das.SelectCommand.Connection.Close()
 
         Return ds
 

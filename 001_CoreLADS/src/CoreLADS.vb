@@ -181,7 +181,7 @@ Public Class CoreLADS
         request = Me.service.GetRequestObject(token)
         response = New WW_Webservice.Response
         ProcessActivity("Process any outstanding DZA packages.")
-        If Me.service.CheckFunctionality(token.UserID) Then
+        If Not token Is Nothing AndAlso Me.service.CheckFunctionality(token.UserID) Then
             ProcessActivity("User is able to unpack DZA packages.")
             For Each row As DataRow In AccessDB.ProcessDownloadedApps.Tables(0).Rows
                 Dim strFileName = System.IO.Path.Combine(ConfigurationManager.AppSettings("StorageFolder.DataSpaceInbound"), CStr(row("FileName")))
@@ -240,8 +240,15 @@ Public Class CoreLADS
             request.RequestType = WW_Webservice.Type.ReceiveXMLFile
             request.ReceiveXMLFile.FileType = _RequestType
 
-            ' Pick up the document contents.
-            filecontent = File.Open(finfo.FullName, FileMode.Open, FileAccess.Read)
+            ' Pick up the document contents, once whoever is still writing the new file has closed it.
+            Do
+                Try
+                    filecontent = File.Open(finfo.FullName, FileMode.Open, FileAccess.Read)
+                    Exit Do
+                Catch ex As IOException When File.Exists(finfo.FullName)
+                    Thread.Sleep(1000)
+                End Try
+            Loop
             ReDim buffer(CInt(filecontent.Length - 1))
             filecontent.Read(buffer, 0, CInt(filecontent.Length))
             request.FileName = finfo.Name
@@ -271,6 +278,7 @@ Public Class CoreLADS
             End If
 
         Catch ex As Exception
+            If Not filecontent Is Nothing Then filecontent.Close()
             ProcessActivity("Error in TFRFile function( File:" & e_fullname & " ): " & ex.Message, True)
             Retry()
         End Try
@@ -363,10 +371,9 @@ Public Class CoreLADS
                     ProcessActivity("Login Error : " & t.Message)
                 Else
                     ProcessActivity("Logged in successfully")
-
+                    m_token = t
                 End If
-                m_token = t
-                Return m_token
+                Return t
 
             Else
                 ProcessActivity("Token already exists, created @ " & FormatDateTime(m_token.Created, DateFormat.GeneralDate))
@@ -585,6 +592,8 @@ Public Class CoreLADS
     End Function
 
     Private Sub Retry()
+        ' The failure may come from a token the service no longer accepts, so log in again next time.
+        m_token = Nothing
 
         Select Case Me.m_retrycounter
             Case 10
@@ -668,11 +677,7 @@ Public Class CoreLADS
                     streamWriter.Close()
                 End If
 
-                Try
-                    zn = zf.GetNextEntry()
-                Catch e As Exception
-                    zn = Nothing
-                End Try
+                zn = zf.GetNextEntry()
             Loop
 
         Finally
@@ -707,6 +712,8 @@ Public Class CoreLADS
             appNo = doc.GetElementsByTagName("SUBMISSIONID")(0).InnerText
 
         End If
+        ' The submission's folder must lie inside the storage root.
+        GetEntryTargetPath(CStr(storageLocation), CStr(appNo))
         ProcessActivity("Storage location: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)).ToString)
         UnpackProcessActivity("Storage location: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)).ToString)
         ProcessActivity("Number of documents attached to this application: (" & documents.Count & ")")
@@ -726,12 +733,13 @@ Public Class CoreLADS
                     Me.ProcessActivity("Copying file: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText.ToString)
                     Me.UnpackProcessActivity("Copying file: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText.ToString)
                     Try
-                        System.IO.File.Copy(unpackPath & "\" & node("FileName").InnerText.ToString, (IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText.ToString), False)
+                        System.IO.File.Copy(GetEntryTargetPath(CStr(unpackPath), node("FileName").InnerText.ToString), GetEntryTargetPath(IO.Path.Combine(CStr(storageLocation), CStr(appNo)), node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText.ToString), False)
                     Catch ex As Exception
                         ProcessActivity("An error occured: " & ex.Message.ToString)
                         ProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
                         UnpackProcessActivity("An error occured: " & ex.Message.ToString)
                         UnpackProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
+                        Throw
                     End Try
                 Next
 
@@ -745,12 +753,13 @@ Public Class CoreLADS
                     ProcessActivity("Copying file: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("FileName").InnerText.ToString)
                     UnpackProcessActivity("Copying file: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("FileName").InnerText.ToString)
                     Try
-                        System.IO.File.Copy(unpackPath & "\" & node("FileName").InnerText.ToString, IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("FileName").InnerText.ToString, False)
+                        System.IO.File.Copy(GetEntryTargetPath(CStr(unpackPath), node("FileName").InnerText.ToString), GetEntryTargetPath(IO.Path.Combine(CStr(storageLocation), CStr(appNo)), node("FileName").InnerText.ToString), False)
                     Catch ex As Exception
                         ProcessActivity("An error occured: " & ex.Message.ToString)
                         ProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
                         UnpackProcessActivity("An error occured: " & ex.Message.ToString)
                         UnpackProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
+                        Throw
                     End Try
                 Next
 
@@ -767,7 +776,7 @@ Public Class CoreLADS
             For Each node As XmlNode In documents
                 ProcessActivity("deleting file: " & unpackPath & "\" & node("FileName").InnerText.ToString)
                 UnpackProcessActivity("deleting file: " & unpackPath & "\" & node("FileName").InnerText.ToString)
-                IO.File.Delete(Path.Combine(unpackPath, node("FileName").InnerText.ToString))
+                IO.File.Delete(GetEntryTargetPath(CStr(unpackPath), node("FileName").InnerText.ToString))
             Next
 
             IO.File.Delete(Path.Combine(unpackPath, "dza.xml"))
@@ -783,7 +792,7 @@ Public Class CoreLADS
             ProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
             UnpackProcessActivity("An error occured: " & ex.Message.ToString)
             UnpackProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
-
+            Throw
         End Try
 
     End Sub
@@ -792,7 +801,7 @@ Public Class CoreLADS
         Dim root As String = Path.GetFullPath(baseFolder).TrimEnd(Path.DirectorySeparatorChar, Path.AltDirectorySeparatorChar) & Path.DirectorySeparatorChar
         Dim target As String = Path.GetFullPath(Path.Combine(root, entryName))
         If Not target.StartsWith(root, StringComparison.OrdinalIgnoreCase) Then
-            Throw New InvalidDataException("Zip entry resolves outside the unpack folder: " & entryName)
+            Throw New InvalidDataException(entryName & " resolves outside " & baseFolder)
         End If
         Return target
     End Function

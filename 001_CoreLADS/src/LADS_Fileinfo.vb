@@ -4,7 +4,7 @@ Imports System.IO
 
 ''' <summary>
 ''' Finds a name not yet on disk by adding _1, _2 and so on before the extension. With report.zip
-''' and report_1.zip present, UniqueName is report_2.zip.
+''' and report_1.zip present, UniqueName is report_2.zip; with report present, report_1.
 ''' </summary>
 Class LADS_Fileinfo
     Private _origfilename As String
@@ -16,12 +16,12 @@ Class LADS_Fileinfo
         Dim _count As Int32 = 0
 
         _origfilename = FullFileName
-        _extension = Right$(FullFileName, Len(FullFileName) - InStrRev(FullFileName, "."))
+        _extension = Mid$(Path.GetExtension(FullFileName), 2)
 
         Do While (File.Exists(FullFileName))
             _count = _count + 1
             ' Each pass rebuilds the name from the original, so suffixes never stack.
-            FullFileName = Left$(_origfilename, Len(_origfilename) - (Len(_extension) + 1)) & "_" & _count & "." & _extension
+            FullFileName = Left$(_origfilename, Len(_origfilename) - Len(Path.GetExtension(_origfilename))) & "_" & _count & Path.GetExtension(_origfilename)
         Loop
 
         _Newuniquename = FullFileName

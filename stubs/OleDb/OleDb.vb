@@ -80,7 +80,7 @@ Namespace Global.System.Data.OleDb
         End Sub
 
         Public Function Fill(ByVal dataSet As DataSet) As Integer
-            Using adapter As New Global.Mono.Data.Sqlite.SqliteDataAdapter(SelectCommand.ToSqlite())
+            Using command = SelectCommand.ToSqlite(), adapter As New Global.Mono.Data.Sqlite.SqliteDataAdapter(command)
                 Return adapter.Fill(dataSet)
             End Using
         End Function
