@@ -7,7 +7,6 @@ Imports System.Collections.Generic
 Imports ICSharpCode.SharpZipLib.Zip
 Imports ICSharpCode.SharpZipLib.Core
 Imports CoreLADS.WW_Webservice.WhirlWind
-Imports System.Diagnostics
 Imports System.Threading
 Imports System.Xml
 Imports CoreLADS.WW_Webservice
@@ -67,7 +66,6 @@ Public Class CoreLADS
         LADS.SF_OtherRequests_Processed = Path.Combine(LADS.SF_OtherRequests, "processed")
 
         Dim request As Request
-        Dim response As Response
         Dim token As Token
 
         If UCase(ConfigurationManager.AppSettings("UseProxy")) = "TRUE" Then
@@ -166,7 +164,7 @@ Public Class CoreLADS
             FW_NewApplications.EnableRaisingEvents = True
             FW_OtherRequests.EnableRaisingEvents = True
 
-            Me.tmrmain.Interval = Convert.ToInt64(TimeSpan.FromMinutes(Convert.ToDouble(ConfigurationManager.AppSettings("LADSDownloadInterval").ToString())).TotalMilliseconds.ToString)
+            Me.tmrmain.Interval = TimeSpan.FromMinutes(Convert.ToDouble(ConfigurationManager.AppSettings("LADSDownloadInterval").ToString())).TotalMilliseconds
 
 
             AddHandler tmrmain.Elapsed, AddressOf Me.tmrMain_Elapsed
@@ -179,7 +177,6 @@ Public Class CoreLADS
         token = Me.login
 
         request = Me.service.GetRequestObject(token)
-        response = New WW_Webservice.Response
         ProcessActivity("Process any outstanding DZA packages.")
         If Not token Is Nothing AndAlso Me.service.CheckFunctionality(token.UserID) Then
             ProcessActivity("User is able to unpack DZA packages.")
@@ -187,12 +184,12 @@ Public Class CoreLADS
                 Dim strFileName = System.IO.Path.Combine(ConfigurationManager.AppSettings("StorageFolder.DataSpaceInbound"), CStr(row("FileName")))
                 Try
                     Me.UnzipPackage(strFileName)
-                    AccessDB.UpdateUnpacked(Convert.ToInt32(row("ID").ToString))
+                    AccessDB.UpdateUnpacked(CInt(row("ID")))
 
                 Catch Ex As Exception
                     ProcessActivity("Failed to unpack: " & strFileName)
-                    AccessDB.UpdateErrorCount(Convert.ToInt32(row("ID").ToString))
-                    AccessDB.StoreErrorDetails(Convert.ToInt32(row("ID").ToString), Ex.Message)
+                    AccessDB.UpdateErrorCount(CInt(row("ID")))
+                    AccessDB.StoreErrorDetails(CInt(row("ID")), Ex.Message)
                     ErrorProcessActivity(Ex.Message)
 
                 End Try
@@ -233,7 +230,6 @@ Public Class CoreLADS
 
             'Connect to WebService and submit the file
             token = Me.login
-            response = New WW_Webservice.Response()
 
             request = Me.service.GetRequestObject(token)
 
@@ -321,11 +317,6 @@ Public Class CoreLADS
     End Sub
 
     Public Sub ProcessActivity(ByVal message As String, Optional ByVal _AlwaysRecord As Boolean = False)
-        Dim thisMethodName As String
-        Dim st As New StackTrace(True)
-
-        Dim sf As StackFrame = st.GetFrame(1)
-        thisMethodName = sf.GetMethod.Name()
         If Verbose Then _AlwaysRecord = True
 
         If _AlwaysRecord Then
@@ -335,11 +326,6 @@ Public Class CoreLADS
     End Sub
 
     Public Sub UnpackProcessActivity(ByVal message As String, Optional ByVal _AlwaysRecord As Boolean = False)
-        Dim thisMethodName As String
-        Dim st As New StackTrace(True)
-
-        Dim sf As StackFrame = st.GetFrame(1)
-        thisMethodName = sf.GetMethod.Name()
         If Verbose Then _AlwaysRecord = True
 
         If _AlwaysRecord Then
@@ -349,11 +335,6 @@ Public Class CoreLADS
     End Sub
 
     Public Sub ErrorProcessActivity(ByVal message As String, Optional ByVal _AlwaysRecord As Boolean = False)
-        Dim thisMethodName As String
-        Dim st As New StackTrace(True)
-
-        Dim sf As StackFrame = st.GetFrame(1)
-        thisMethodName = sf.GetMethod.Name()
         If Verbose Then _AlwaysRecord = True
 
         If _AlwaysRecord Then
@@ -365,8 +346,7 @@ Public Class CoreLADS
     Private Function login() As WW_Webservice.Token
         Try
             If m_token Is Nothing Then
-                Dim t As New WW_Webservice.Token
-                t = service.Login(CFG_Username, CFG_Password, CFG_AuthorityID)
+                Dim t As WW_Webservice.Token = service.Login(CFG_Username, CFG_Password, CFG_AuthorityID)
                 If Not t.Valid Then
                     ProcessActivity("Login Error : " & t.Message)
                 Else
@@ -440,7 +420,7 @@ Public Class CoreLADS
         Dim token = login()
 
         Dim request = Me.service.GetRequestObject(token)
-        Dim response As New WW_Webservice.Response
+        Dim response As WW_Webservice.Response
 
         filecount = 0
 
@@ -500,32 +480,32 @@ Public Class CoreLADS
                         End If
                         System.IO.File.Copy(LADSFileInfo.UniqueName, dzaFinfo.UniqueName)
                         ProcessActivity("successfully Copied file to DZA inbound directory")
-                        AccessDB.UpdateDownload(Convert.ToInt32(row("ID").ToString))
+                        AccessDB.UpdateDownload(CInt(row("ID")))
 
                         If Me.service.CheckFunctionality(token.UserID) Then
                             ProcessActivity("User is able to unpack DZA packages.")
 
                             Try
                                 Me.UnzipPackage(dzaFinfo.UniqueName)
-                                AccessDB.UpdateUnpacked(Convert.ToInt32(row("ID").ToString))
+                                AccessDB.UpdateUnpacked(CInt(row("ID")))
 
                             Catch Ex As Exception
                                 ProcessActivity("Failed to unpack: " & dzaFinfo.UniqueName)
-                                AccessDB.UpdateErrorCount(Convert.ToInt32(row("ID").ToString))
-                                AccessDB.StoreErrorDetails(Convert.ToInt32(row("ID").ToString), Ex.Message)
+                                AccessDB.UpdateErrorCount(CInt(row("ID")))
+                                AccessDB.StoreErrorDetails(CInt(row("ID")), Ex.Message)
                                 ErrorProcessActivity(Ex.Message)
                             End Try
                         End If
                     Catch ex As Exception
                         ProcessActivity("unable to copy file to DataSpaceDirectory" & ex.Message, False)
-                        AccessDB.UpdateErrorCount(Convert.ToInt32(row("ID").ToString))
-                        AccessDB.StoreErrorDetails(Convert.ToInt32(row("ID").ToString), ex.Message)
+                        AccessDB.UpdateErrorCount(CInt(row("ID")))
+                        AccessDB.StoreErrorDetails(CInt(row("ID")), ex.Message)
                         ErrorProcessActivity(ex.Message)
                     End Try
                 Else
                     ProcessActivity("Unable to download requested file (" & _request.FileName & ") - Error :" & response.LastError, True)
-                    AccessDB.UpdateErrorCount(Convert.ToInt32(row("ID").ToString))
-                    AccessDB.StoreErrorDetails(Convert.ToInt32(row("ID").ToString), response.LastError)
+                    AccessDB.UpdateErrorCount(CInt(row("ID")))
+                    AccessDB.StoreErrorDetails(CInt(row("ID")), response.LastError)
                     ErrorProcessActivity(response.LastError)
                 End If
             Next
@@ -554,7 +534,7 @@ Public Class CoreLADS
         Dim token = login()
 
         Dim request = Me.service.GetRequestObject(token)
-        Dim response As New WW_Webservice.Response
+        Dim response As WW_Webservice.Response
 
         Dim DownloadPath As String
         DownloadPath = ConfigurationManager.AppSettings("StorageFolder.LocalDownloadQ")
@@ -598,13 +578,13 @@ Public Class CoreLADS
         Select Case Me.m_retrycounter
             Case 10
                 m_retrycounter += 1
-                Me.tmrmain.Interval = Convert.ToInt64(TimeSpan.FromHours(5).TotalMilliseconds.ToString)
+                Me.tmrmain.Interval = TimeSpan.FromHours(5).TotalMilliseconds
                 ProcessActivity("Retry counter incremented to " & Me.m_retrycounter & " and retry interval increased to 5 hours")
                 CurrentStatus = "Idle"
                 Me.tmrmain.Start()
             Case 5
                 m_retrycounter += 1
-                Me.tmrmain.Interval = Convert.ToInt64(TimeSpan.FromHours(1).TotalMilliseconds.ToString)
+                Me.tmrmain.Interval = TimeSpan.FromHours(1).TotalMilliseconds
                 ProcessActivity("Retry counter incremented to " & Me.m_retrycounter & " and retry interval increased to 1 hour")
                 CurrentStatus = "Idle"
                 Me.tmrmain.Start()
@@ -622,7 +602,7 @@ Public Class CoreLADS
     Private Sub ResetRetryCounter()
         If m_retrycounter > 0 Then
             m_retrycounter = 0
-            Me.tmrmain.Interval = Convert.ToInt64(TimeSpan.FromMinutes(Convert.ToDouble(ConfigurationManager.AppSettings("LADSDownloadInterval").ToString())).TotalMilliseconds.ToString)
+            Me.tmrmain.Interval = TimeSpan.FromMinutes(Convert.ToDouble(ConfigurationManager.AppSettings("LADSDownloadInterval").ToString())).TotalMilliseconds
             ProcessActivity("Resetting Retry counter")
             CurrentStatus = "Idle"
         End If
@@ -638,7 +618,6 @@ Public Class CoreLADS
         Dim streamWriter As FileStream = Nothing
         UnzipEvent = True   'This is set true to make sure that the unpack log file gets sent
         CurrentStatus = "Unziping Package"
-        Dim app_no As Integer = 1
         Dim documents As Xml.XmlNodeList
         Dim unpackPath = ConfigurationManager.AppSettings("StorageFolder.UnpackedTempLocation").ToString
         Dim zf As New ZipInputStream(New FileStream(DZAPath, FileMode.Open, FileAccess.Read))
@@ -656,7 +635,7 @@ Public Class CoreLADS
 
 
                 Dim entryPath As String
-                entryPath = GetEntryTargetPath(CStr(unpackPath), zn.Name)
+                entryPath = GetEntryTargetPath(unpackPath, zn.Name)
 
                 If zn.IsDirectory Then
                     Directory.CreateDirectory(entryPath)
@@ -697,8 +676,8 @@ Public Class CoreLADS
         Dim removeDZA As Boolean = Convert.ToBoolean(ConfigurationManager.AppSettings("StorageFolder.RemoveDZA").ToString)
 
 
-        Dim storageLocation As Object = ConfigurationManager.AppSettings("StorageFolder.RootLocation").ToString
-        Dim appNo As Object
+        Dim storageLocation As String = ConfigurationManager.AppSettings("StorageFolder.RootLocation").ToString
+        Dim appNo As String
 
         ProcessActivity("loading xml file : " & unpackPath & "\dza.xml")
         UnpackProcessActivity("loading xml file : " & unpackPath & "\dza.xml")
@@ -713,9 +692,9 @@ Public Class CoreLADS
 
         End If
         ' The submission's folder must lie inside the storage root.
-        GetEntryTargetPath(CStr(storageLocation), CStr(appNo))
-        ProcessActivity("Storage location: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)).ToString)
-        UnpackProcessActivity("Storage location: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)).ToString)
+        GetEntryTargetPath(storageLocation, appNo)
+        ProcessActivity("Storage location: " & IO.Path.Combine(storageLocation, appNo))
+        UnpackProcessActivity("Storage location: " & IO.Path.Combine(storageLocation, appNo))
         ProcessActivity("Number of documents attached to this application: (" & documents.Count & ")")
         UnpackProcessActivity("Number of documents attached to this application: (" & documents.Count & ")")
         ProcessActivity("Check to see if we are renaming the files: " & KeepFiles.ToString)
@@ -724,59 +703,59 @@ Public Class CoreLADS
         Try
 
             If KeepFiles Then
-                If Not IO.Directory.Exists(IO.Path.Combine(CStr(storageLocation), CStr(appNo))) Then
-                    ProcessActivity("Creating directory : " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)))
-                    UnpackProcessActivity("Creating directory : " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)))
-                    System.IO.Directory.CreateDirectory(IO.Path.Combine(CStr(storageLocation), CStr(appNo)))
+                If Not IO.Directory.Exists(IO.Path.Combine(storageLocation, appNo)) Then
+                    ProcessActivity("Creating directory : " & IO.Path.Combine(storageLocation, appNo))
+                    UnpackProcessActivity("Creating directory : " & IO.Path.Combine(storageLocation, appNo))
+                    System.IO.Directory.CreateDirectory(IO.Path.Combine(storageLocation, appNo))
                 End If
                 For Each node As XmlNode In documents
-                    Me.ProcessActivity("Copying file: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText.ToString)
-                    Me.UnpackProcessActivity("Copying file: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText.ToString)
+                    Me.ProcessActivity("Copying file: " & IO.Path.Combine(storageLocation, appNo) & "\" & node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText)
+                    Me.UnpackProcessActivity("Copying file: " & IO.Path.Combine(storageLocation, appNo) & "\" & node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText)
                     Try
-                        System.IO.File.Copy(GetEntryTargetPath(CStr(unpackPath), node("FileName").InnerText.ToString), GetEntryTargetPath(IO.Path.Combine(CStr(storageLocation), CStr(appNo)), node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText.ToString), False)
+                        System.IO.File.Copy(GetEntryTargetPath(unpackPath, node("FileName").InnerText), GetEntryTargetPath(IO.Path.Combine(storageLocation, appNo), node("DocNo").InnerText & "_" & node("SheetNo").InnerText & "_" & node("RevNo").InnerText & "_" & node("FileName").InnerText), False)
                     Catch ex As Exception
-                        ProcessActivity("An error occured: " & ex.Message.ToString)
-                        ProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
-                        UnpackProcessActivity("An error occured: " & ex.Message.ToString)
-                        UnpackProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
+                        ProcessActivity("An error occured: " & ex.Message)
+                        ProcessActivity("Stack trace for error: " & ex.StackTrace)
+                        UnpackProcessActivity("An error occured: " & ex.Message)
+                        UnpackProcessActivity("Stack trace for error: " & ex.StackTrace)
                         Throw
                     End Try
                 Next
 
             Else
-                If Not IO.Directory.Exists(IO.Path.Combine(CStr(storageLocation), CStr(appNo))) Then
-                    ProcessActivity("Creating directory : " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)))
-                    UnpackProcessActivity("Creating directory : " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)))
-                    System.IO.Directory.CreateDirectory(IO.Path.Combine(CStr(storageLocation), CStr(appNo)))
+                If Not IO.Directory.Exists(IO.Path.Combine(storageLocation, appNo)) Then
+                    ProcessActivity("Creating directory : " & IO.Path.Combine(storageLocation, appNo))
+                    UnpackProcessActivity("Creating directory : " & IO.Path.Combine(storageLocation, appNo))
+                    System.IO.Directory.CreateDirectory(IO.Path.Combine(storageLocation, appNo))
                 End If
                 For Each node As XmlNode In documents
-                    ProcessActivity("Copying file: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("FileName").InnerText.ToString)
-                    UnpackProcessActivity("Copying file: " & IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\" & node("FileName").InnerText.ToString)
+                    ProcessActivity("Copying file: " & IO.Path.Combine(storageLocation, appNo) & "\" & node("FileName").InnerText)
+                    UnpackProcessActivity("Copying file: " & IO.Path.Combine(storageLocation, appNo) & "\" & node("FileName").InnerText)
                     Try
-                        System.IO.File.Copy(GetEntryTargetPath(CStr(unpackPath), node("FileName").InnerText.ToString), GetEntryTargetPath(IO.Path.Combine(CStr(storageLocation), CStr(appNo)), node("FileName").InnerText.ToString), False)
+                        System.IO.File.Copy(GetEntryTargetPath(unpackPath, node("FileName").InnerText), GetEntryTargetPath(IO.Path.Combine(storageLocation, appNo), node("FileName").InnerText), False)
                     Catch ex As Exception
-                        ProcessActivity("An error occured: " & ex.Message.ToString)
-                        ProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
-                        UnpackProcessActivity("An error occured: " & ex.Message.ToString)
-                        UnpackProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
+                        ProcessActivity("An error occured: " & ex.Message)
+                        ProcessActivity("Stack trace for error: " & ex.StackTrace)
+                        UnpackProcessActivity("An error occured: " & ex.Message)
+                        UnpackProcessActivity("Stack trace for error: " & ex.StackTrace)
                         Throw
                     End Try
                 Next
 
             End If
             Try
-                System.IO.File.Copy(unpackPath & "\dza.xml", IO.Path.Combine(CStr(storageLocation), CStr(appNo)) & "\dza.xml")
+                System.IO.File.Copy(unpackPath & "\dza.xml", IO.Path.Combine(storageLocation, appNo) & "\dza.xml")
             Catch ex As Exception
-                ProcessActivity("An error occured: " & ex.Message.ToString)
-                ProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
-                UnpackProcessActivity("An error occured: " & ex.Message.ToString)
-                UnpackProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
+                ProcessActivity("An error occured: " & ex.Message)
+                ProcessActivity("Stack trace for error: " & ex.StackTrace)
+                UnpackProcessActivity("An error occured: " & ex.Message)
+                UnpackProcessActivity("Stack trace for error: " & ex.StackTrace)
             End Try
 
             For Each node As XmlNode In documents
-                ProcessActivity("deleting file: " & unpackPath & "\" & node("FileName").InnerText.ToString)
-                UnpackProcessActivity("deleting file: " & unpackPath & "\" & node("FileName").InnerText.ToString)
-                IO.File.Delete(GetEntryTargetPath(CStr(unpackPath), node("FileName").InnerText.ToString))
+                ProcessActivity("deleting file: " & unpackPath & "\" & node("FileName").InnerText)
+                UnpackProcessActivity("deleting file: " & unpackPath & "\" & node("FileName").InnerText)
+                IO.File.Delete(GetEntryTargetPath(unpackPath, node("FileName").InnerText))
             Next
 
             IO.File.Delete(Path.Combine(unpackPath, "dza.xml"))
@@ -788,10 +767,10 @@ Public Class CoreLADS
                 End Try
             End If
         Catch ex As Exception
-            ProcessActivity("An error occured: " & ex.Message.ToString)
-            ProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
-            UnpackProcessActivity("An error occured: " & ex.Message.ToString)
-            UnpackProcessActivity("Stack trace for error: " & ex.StackTrace.ToString)
+            ProcessActivity("An error occured: " & ex.Message)
+            ProcessActivity("Stack trace for error: " & ex.StackTrace)
+            UnpackProcessActivity("An error occured: " & ex.Message)
+            UnpackProcessActivity("Stack trace for error: " & ex.StackTrace)
             Throw
         End Try
 
