@@ -51,7 +51,7 @@ Public Class CoreLADS
 
     End Sub
 
-    Public Sub StartMonitor(ByVal [_Service] As Boolean)
+    Public Sub StartMonitor(ByVal serviceMode As Boolean)
 
         ProcessActivity("Running StartMonitor process")
 
@@ -141,7 +141,7 @@ Public Class CoreLADS
 
         ProcessActivity("Folders processed")
 
-        If [_Service] Then
+        If serviceMode Then
             ProcessActivity("In service mode")
 
             FW_StatusUpdates = New FileSystemWatcher(LADS.SF_StatusUpdates, "*.*")
@@ -406,7 +406,7 @@ Public Class CoreLADS
 
         Dim downloadPath As String
         Dim downloadQDirInfo As New IO.DirectoryInfo(ConfigurationManager.AppSettings("StorageFolder.LocalDownloadQ"))
-        Dim YNFiles() As System.IO.FileInfo = downloadQDirInfo.GetFiles()
+        Dim listFiles() As System.IO.FileInfo = downloadQDirInfo.GetFiles()
         Dim dfile As FileInfo
 
         Dim LADSFileInfo As LADS_Fileinfo
@@ -425,11 +425,11 @@ Public Class CoreLADS
         filecount = 0
 
         'Create a common request object for the downloads.
-        Dim _request = Me.service.GetRequestObject(token)
-        _request.RequestType = WW_Webservice.Type.DownloadFile
+        Dim downloadRequest = Me.service.GetRequestObject(token)
+        downloadRequest.RequestType = WW_Webservice.Type.DownloadFile
         Dim countdownloaded As Integer = 0
 
-        For Each dfile In YNFiles
+        For Each dfile In listFiles
 
             'Read the XML of the download q
             objdownload.ReadXml(dfile.FullName)
@@ -458,8 +458,8 @@ Public Class CoreLADS
                 downloadPath = System.IO.Path.Combine(downloadPath, CStr(row("filename")))
                 ProcessActivity("Attempting to download into : " & downloadPath)
 
-                _request.FileName = CStr(row("filename"))
-                response = service.ProcessRequest(token, _request)
+                downloadRequest.FileName = CStr(row("filename"))
+                response = service.ProcessRequest(token, downloadRequest)
 
                 If response.Result Then
                     LADSFileInfo = New LADS_Fileinfo(downloadPath)
@@ -503,7 +503,7 @@ Public Class CoreLADS
                         ErrorProcessActivity(ex.Message)
                     End Try
                 Else
-                    ProcessActivity("Unable to download requested file (" & _request.FileName & ") - Error :" & response.LastError, True)
+                    ProcessActivity("Unable to download requested file (" & downloadRequest.FileName & ") - Error :" & response.LastError, True)
                     AccessDB.UpdateErrorCount(CInt(row("ID")))
                     AccessDB.StoreErrorDetails(CInt(row("ID")), response.LastError)
                     ErrorProcessActivity(response.LastError)
@@ -615,64 +615,64 @@ Public Class CoreLADS
     End Sub
 
     Private Sub UnzipPackage(ByVal DZAPath As String)
-        Dim streamWriter As FileStream = Nothing
+        Dim entryFile As FileStream = Nothing
         UnzipEvent = True   'This is set true to make sure that the unpack log file gets sent
         CurrentStatus = "Unziping Package"
         Dim documents As Xml.XmlNodeList
         Dim unpackPath = ConfigurationManager.AppSettings("StorageFolder.UnpackedTempLocation").ToString
-        Dim zf As New ZipInputStream(New FileStream(DZAPath, FileMode.Open, FileAccess.Read))
-        zf.Password = "<zip-password>"
+        Dim zipStream As New ZipInputStream(New FileStream(DZAPath, FileMode.Open, FileAccess.Read))
+        zipStream.Password = "<zip-password>"
         Try
-            Dim zn As ZipEntry = zf.GetNextEntry()
+            Dim entry As ZipEntry = zipStream.GetNextEntry()
 
 
             'ensure directory exists
             Directory.CreateDirectory(unpackPath)
 
             'If the package is unziped then rename the files with the information inside the xml file
-            Do While Not zn Is Nothing
-                ProcessActivity("extracting files to: " & unpackPath & "\" & zn.Name)
+            Do While Not entry Is Nothing
+                ProcessActivity("extracting files to: " & unpackPath & "\" & entry.Name)
 
 
                 Dim entryPath As String
-                entryPath = GetEntryTargetPath(unpackPath, zn.Name)
+                entryPath = GetEntryTargetPath(unpackPath, entry.Name)
 
-                If zn.IsDirectory Then
+                If entry.IsDirectory Then
                     Directory.CreateDirectory(entryPath)
                 Else
                     If Not Directory.Exists(Path.GetDirectoryName(entryPath)) Then
                         Directory.CreateDirectory(Path.GetDirectoryName(entryPath))
                     End If
 
-                    streamWriter = New FileStream(entryPath, FileMode.Create, FileAccess.Write)
+                    entryFile = New FileStream(entryPath, FileMode.Create, FileAccess.Write)
 
                     Dim Sizebytes As Integer
                     Dim databuffer(4096) As Byte
-                    Sizebytes = zf.Read(databuffer, 0, 4096)
+                    Sizebytes = zipStream.Read(databuffer, 0, 4096)
                     Do While Sizebytes > 0
-                        streamWriter.Write(databuffer, 0, Sizebytes)
-                        Sizebytes = zf.Read(databuffer, 0, 4096)
+                        entryFile.Write(databuffer, 0, Sizebytes)
+                        Sizebytes = zipStream.Read(databuffer, 0, 4096)
                     Loop
-                    streamWriter.Close()
+                    entryFile.Close()
                 End If
 
-                zn = zf.GetNextEntry()
+                entry = zipStream.GetNextEntry()
             Loop
 
         Finally
             'close the files
-            If Not zf Is Nothing Then
-                zf.Close()
+            If Not zipStream Is Nothing Then
+                zipStream.Close()
             End If
-            If Not streamWriter Is Nothing Then
-                streamWriter.Close()
+            If Not entryFile Is Nothing Then
+                entryFile.Close()
             End If
         End Try
 
 
         Dim doc As XmlDocument = New XmlDocument
         doc.XmlResolver = Nothing
-        Dim KeepFiles As Boolean = Convert.ToBoolean(ConfigurationManager.AppSettings("StorageFolder.RenameFiles").ToString)
+        Dim renameFiles As Boolean = Convert.ToBoolean(ConfigurationManager.AppSettings("StorageFolder.RenameFiles").ToString)
         Dim removeDZA As Boolean = Convert.ToBoolean(ConfigurationManager.AppSettings("StorageFolder.RemoveDZA").ToString)
 
 
@@ -697,12 +697,12 @@ Public Class CoreLADS
         UnpackProcessActivity("Storage location: " & IO.Path.Combine(storageLocation, appNo))
         ProcessActivity("Number of documents attached to this application: (" & documents.Count & ")")
         UnpackProcessActivity("Number of documents attached to this application: (" & documents.Count & ")")
-        ProcessActivity("Check to see if we are renaming the files: " & KeepFiles.ToString)
-        UnpackProcessActivity("Check to see if we are renaming the files: " & KeepFiles.ToString)
+        ProcessActivity("Check to see if we are renaming the files: " & renameFiles.ToString)
+        UnpackProcessActivity("Check to see if we are renaming the files: " & renameFiles.ToString)
 
         Try
 
-            If KeepFiles Then
+            If renameFiles Then
                 If Not IO.Directory.Exists(IO.Path.Combine(storageLocation, appNo)) Then
                     ProcessActivity("Creating directory : " & IO.Path.Combine(storageLocation, appNo))
                     UnpackProcessActivity("Creating directory : " & IO.Path.Combine(storageLocation, appNo))
@@ -789,8 +789,8 @@ Public Class CoreLADS
 
         Try
             If UnzipEvent = True Then
-                Dim trcDir As String = Tracer.GetTraceDir("Unknown") & "\WW.Unpack.txt"
-                File.Copy(trcDir, ConfigurationManager.AppSettings("StorageFolder.OtherRequests").ToString() & "\WW.Unpack_" & Date.Now.Day & Date.Now.Month & Date.Now.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & ".txt")
+                Dim logFile As String = Tracer.GetTraceDir("Unknown") & "\WW.Unpack.txt"
+                File.Copy(logFile, ConfigurationManager.AppSettings("StorageFolder.OtherRequests").ToString() & "\WW.Unpack_" & Date.Now.Day & Date.Now.Month & Date.Now.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & ".txt")
 
             End If
         Catch Ex As Exception
@@ -800,8 +800,8 @@ Public Class CoreLADS
 
         Try
             If AccessDB.ErrorEvent = True Then
-                Dim trcDir As String = Tracer.GetTraceDir("Unknown") & "\WW.ErrorLog.txt"
-                File.Copy(trcDir, ConfigurationManager.AppSettings("StorageFolder.OtherRequests").ToString() & "\WW.ErrorLog_" & Date.Now.Day & Date.Now.Month & Date.Now.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & ".txt")
+                Dim logFile As String = Tracer.GetTraceDir("Unknown") & "\WW.ErrorLog.txt"
+                File.Copy(logFile, ConfigurationManager.AppSettings("StorageFolder.OtherRequests").ToString() & "\WW.ErrorLog_" & Date.Now.Day & Date.Now.Month & Date.Now.Year & Date.Now.Hour & Date.Now.Minute & Date.Now.Second & ".txt")
 
             End If
         Catch Ex As Exception
