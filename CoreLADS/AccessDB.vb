@@ -23,7 +23,7 @@ Module AccessDB
         Dim strConnection As String
         Dim thisConnection As OleDbConnection
 
-        Dim LADS_File As Object
+        Dim LADS_File As String
 
         LADS_File = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "LADS.mdb")
 
@@ -219,11 +219,6 @@ Module AccessDB
     End Sub
 
     Public Sub ProcessActivity(ByVal message As String, Optional ByVal _AlwaysRecord As Boolean = False)
-
-        Dim st As New StackTrace(True)
-
-        Dim sf As StackFrame = st.GetFrame(1)
-        Dim E As String = sf.GetMethod().Name
 
         ' Forced to True, so every call is traced whatever the caller passes.
         _AlwaysRecord = True

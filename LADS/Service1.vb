@@ -85,10 +85,10 @@ Public Class Service1
 
             ' Any TimerWait value other than "minutes", in any case, means hours. A
             ' RestartInterval of 1.5 in minutes gives 90000 ms, and 2 in hours gives 7200000 ms.
-            If System.Configuration.ConfigurationManager.AppSettings.Item("TimerWait").ToLower.ToString = "minutes" Then
-                TimerSpan = Convert.ToInt64(TimeSpan.FromMinutes(Convert.ToDouble(System.Configuration.ConfigurationManager.AppSettings.Item("RestartInterval").ToString)).TotalMilliseconds.ToString)
+            If System.Configuration.ConfigurationManager.AppSettings.Item("TimerWait").ToLower = "minutes" Then
+                TimerSpan = CLng(TimeSpan.FromMinutes(Convert.ToDouble(System.Configuration.ConfigurationManager.AppSettings.Item("RestartInterval").ToString)).TotalMilliseconds)
             Else
-                TimerSpan = Convert.ToInt64(TimeSpan.FromHours(Convert.ToDouble(System.Configuration.ConfigurationManager.AppSettings.Item("RestartInterval").ToString)).TotalMilliseconds.ToString)
+                TimerSpan = CLng(TimeSpan.FromHours(Convert.ToDouble(System.Configuration.ConfigurationManager.AppSettings.Item("RestartInterval").ToString)).TotalMilliseconds)
             End If
 
             Try
@@ -117,19 +117,19 @@ Public Class Service1
         CoreLADS.Tracer.Trace("Restarting starting service", True, "", False)
         Try
 
-            If Not Core.CurrentStatus.ToString.ToLower = "idle" Then
-                CoreLADS.Tracer.Trace("Can't restart service as system is currently " & Core.CurrentStatus.ToString, True, "", False)
+            If Not Core.CurrentStatus.ToLower = "idle" Then
+                CoreLADS.Tracer.Trace("Can't restart service as system is currently " & Core.CurrentStatus, True, "", False)
 
 
                 ' While the engine is busy, retry after 2 minutes, which is 120000 ms.
-                TimerSpan = Convert.ToInt64(TimeSpan.FromMinutes(2).TotalMilliseconds.ToString)
+                TimerSpan = CLng(TimeSpan.FromMinutes(2).TotalMilliseconds)
 
                 RestartTimer.Interval = TimerSpan
 
                 RestartTimer.Start()
 
             Else
-                CoreLADS.Tracer.Trace("Restarting service as system is currently " & Core.CurrentStatus.ToString, True, "", False)
+                CoreLADS.Tracer.Trace("Restarting service as system is currently " & Core.CurrentStatus, True, "", False)
                 ' Start throws if this service is not installed or is already running, and the
                 ' Catch below logs it.
                 Using service As New System.ServiceProcess.ServiceController("QUARORO-LADS BC Restarter")
@@ -139,7 +139,7 @@ Public Class Service1
 
 
         Catch ex As Exception
-            CoreLADS.Tracer.Trace(ex.Message.ToString, True, "", False)
+            CoreLADS.Tracer.Trace(ex.Message, True, "", False)
         End Try
     End Sub
 
