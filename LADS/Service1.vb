@@ -60,7 +60,7 @@ Public Class Service1
     Private Core As New CoreLADS.CoreLADS
 
     Private HasWaited As Boolean = False
-    Private xCounter As Integer = 0
+    Private elapsedCount As Integer = 0
     Dim RestartTimer As New Timers.Timer
 
     Dim TimerSpan As Int64
@@ -161,9 +161,9 @@ Public Class Service1
     Private Sub tmrStartProcess_Elapsed(ByVal sender As System.Object, ByVal e As System.Timers.ElapsedEventArgs) Handles tmrStartProcess.Elapsed
         tmrStartProcess.Stop()
 
-        xCounter += 1
+        elapsedCount += 1
 
-        If xCounter >= 2 Then
+        If elapsedCount >= 2 Then
             HasWaited = True
         End If
 
