@@ -14,14 +14,15 @@ Class LADS_Fileinfo
     Public Sub New(ByVal FullFileName As String)
 
         Dim _count As Int32 = 0
+        Dim dotExtension As String = Path.GetExtension(FullFileName)
 
         _origfilename = FullFileName
-        _extension = Mid$(Path.GetExtension(FullFileName), 2)
+        _extension = Mid$(dotExtension, 2)
 
         Do While (File.Exists(FullFileName))
             _count = _count + 1
             ' Each pass rebuilds the name from the original, so suffixes never stack.
-            FullFileName = Left$(_origfilename, Len(_origfilename) - Len(Path.GetExtension(_origfilename))) & "_" & _count & Path.GetExtension(_origfilename)
+            FullFileName = Left$(_origfilename, Len(_origfilename) - Len(dotExtension)) & "_" & _count & dotExtension
         Loop
 
         _Newuniquename = FullFileName
